@@ -9,7 +9,7 @@ Namespace Tencent.Games
     ''' through their controls.
     ''' </summary>
     Class QQSpeed
-        Private Const RegistryKeyName As String = "HKEY_CURRENT_USER\Software\Tencent\QQSpeed"
+        Private Const RegistryKeyName As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Tencent\QQSpeed"
         Private Const StarterFileName As String = "QQSpeed.exe"
         Private Const LoginDialogName As String = "QQ飞车登录"
         Private Const SettingDialogName As String = "QQ飞车系统设置"

@@ -1,0 +1,266 @@
+/*
+ * Stand-in for the Windows DLLs the program calls, for running it under Mono, where user32.dll does
+ * not exist. It is not Windows and not the game client: Mono maps user32.dll to this library
+ * (src/App.config, dllmap, ignored on Windows).
+ *
+ * Its only windows are those of a stand-in game client: a login dialog and a settings dialog, with
+ * the controls the program sets. The client's starter (stubs/client/QQSpeed.exe) asks for the login
+ * dialog by writing its folder into $HOME/.standin-client-request; the next FindWindowW for the
+ * dialog opens it. Clicking its login button appends what the dialog holds to login.log in that
+ * folder, hides the dialog and closes it a second later. Windows of other programs are left alone.
+ */
+#include <stdint.h>
+#include <stdio.h>
+#include <stdlib.h>
+#include <string.h>
+#include <time.h>
+#include <unistd.h>
+#include <uchar.h>
+
+typedef uint16_t wchar16;
+
+enum { LOGIN_DIALOG = 1, SETTING_DIALOG, CONTROL };
+enum { IDC_ACCOUNT = 1001, IDC_PASSWORD, IDC_NETWORK, IDC_OPTIMIZATION, IDC_WINDOWMODE, IDC_DISPLAYMODE,
+       IDC_GAMEPROTOCOL, IDC_SYSTEMSETTING, IDC_LOGIN };
+enum { IDC_MUSIC = 1101, IDC_SOUND, IDC_ACCELERATE, IDC_APPLY };
+enum { WM_SETTEXT = 0x0C, BM_SETCHECK = 0xF1, BM_CLICK = 0xF5, CB_SETCURSEL = 0x14E };
+
+#define MAX_WINDOWS 4096
+#define HANDLE_BASE 0x5100
+
+static const char16_t LOGIN_TITLE[] = u"QQ飞车登录";
+static const char16_t SETTING_TITLE[] = u"QQ飞车系统设置";
+
+struct window {
+    int kind, parent, id, visible, destroyed;
+    double close_at;
+    wchar16 text[256];
+    long value;
+    char dir[1024];
+    int has_settings, music, sound, accelerate;
+};
+
+static struct window windows[MAX_WINDOWS];
+static int window_count;
+
+static double now(void)
+{
+    struct timespec ts;
+    clock_gettime(CLOCK_MONOTONIC, &ts);
+    return ts.tv_sec + ts.tv_nsec / 1e9;
+}
+
+static size_t wlen(const wchar16 *s)
+{
+    size_t n = 0;
+    while (s[n]) n++;
+    return n;
+}
+
+static int wequal(const wchar16 *a, const char16_t *b)
+{
+    size_t i = 0;
+    for (; a[i] && b[i]; i++)
+        if (a[i] != b[i]) return 0;
+    return a[i] == b[i];
+}
+
+/* UTF-16 to UTF-8, at most size - 1 bytes and a terminator. */
+static void to_utf8(const wchar16 *s, char *out, size_t size)
+{
+    size_t o = 0;
+    for (; *s; s++) {
+        uint32_t c = *s;
+        char b[4];
+        int n;
+        if (c >= 0xD800 && c < 0xDC00 && s[1] >= 0xDC00 && s[1] < 0xE000) {
+            c = 0x10000 + ((c - 0xD800) << 10) + (s[1] - 0xDC00);
+            s++;
+        }
+        if (c < 0x80) { b[0] = c; n = 1; }
+        else if (c < 0x800) { b[0] = 0xC0 | c >> 6; b[1] = 0x80 | (c & 0x3F); n = 2; }
+        else if (c < 0x10000) { b[0] = 0xE0 | c >> 12; b[1] = 0x80 | (c >> 6 & 0x3F); b[2] = 0x80 | (c & 0x3F); n = 3; }
+        else { b[0] = 0xF0 | c >> 18; b[1] = 0x80 | (c >> 12 & 0x3F); b[2] = 0x80 | (c >> 6 & 0x3F); b[3] = 0x80 | (c & 0x3F); n = 4; }
+        if (o + n >= size) break;
+        memcpy(out + o, b, n);
+        o += n;
+    }
+    out[o] = 0;
+}
+
+static struct window *lookup(intptr_t handle)
+{
+    intptr_t i = handle - HANDLE_BASE;
+    struct window *w;
+    if (i < 0 || i >= window_count) return NULL;
+    w = &windows[i];
+    if (w->close_at > 0 && now() >= w->close_at) w->destroyed = 1;
+    return w->destroyed ? NULL : w;
+}
+
+static int create(int kind, int parent, int id, const char16_t *title)
+{
+    struct window *w;
+    size_t i;
+    if (window_count == MAX_WINDOWS) return -1;
+    w = &windows[window_count];
+    memset(w, 0, sizeof *w);
+    w->kind = kind;
+    w->parent = parent;
+    w->id = id;
+    w->visible = 1;
+    w->value = kind == CONTROL ? -1 : 0;
+    for (i = 0; title && title[i] && i < 255; i++) w->text[i] = title[i];
+    return window_count++;
+}
+
+static int create_dialog(int kind, int parent, const char16_t *title, int first_id, int last_id)
+{
+    int dialog = create(kind, parent, 0, title), id;
+    for (id = first_id; dialog >= 0 && id <= last_id; id++) {
+        create(CONTROL, dialog, id, NULL);
+        if (id == IDC_WINDOWMODE || id == IDC_GAMEPROTOCOL || id >= IDC_MUSIC) windows[window_count - 1].value = 0;
+    }
+    return dialog;
+}
+
+static struct window *control(int dialog, int id)
+{
+    int i;
+    for (i = 0; i < window_count; i++)
+        if (windows[i].kind == CONTROL && windows[i].parent == dialog && windows[i].id == id) return &windows[i];
+    return NULL;
+}
+
+/* The starter's request: the folder it was started from, or 0 when there is none. */
+static int take_request(char *dir, size_t size)
+{
+    char path[1024];
+    FILE *f;
+    const char *home = getenv("HOME");
+    snprintf(path, sizeof path, "%s/.standin-client-request", home ? home : ".");
+    f = fopen(path, "r");
+    if (!f) return 0;
+    if (!fgets(dir, size, f)) dir[0] = 0;
+    fclose(f);
+    unlink(path);
+    dir[strcspn(dir, "\r\n")] = 0;
+    return 1;
+}
+
+static void log_login(struct window *dialog)
+{
+    int d = dialog - windows;
+    char path[1100], account[768], password[768];
+    FILE *f;
+    to_utf8(control(d, IDC_ACCOUNT)->text, account, sizeof account);
+    to_utf8(control(d, IDC_PASSWORD)->text, password, sizeof password);
+    snprintf(path, sizeof path, "%s/login.log", dialog->dir);
+    f = fopen(path, "a");
+    if (!f) return;
+    fprintf(f, "account=%s password=%s protocol=%ld network=%ld optimization=%ld windowmode=%ld displaymode=%ld",
+            account, password, control(d, IDC_GAMEPROTOCOL)->value, control(d, IDC_NETWORK)->value,
+            control(d, IDC_OPTIMIZATION)->value, control(d, IDC_WINDOWMODE)->value, control(d, IDC_DISPLAYMODE)->value);
+    if (dialog->has_settings)
+        fprintf(f, " music=%d sound=%d accelerate=%d", dialog->music, dialog->sound, dialog->accelerate);
+    fputc('\n', f);
+    fclose(f);
+}
+
+static void click(struct window *button)
+{
+    struct window *dialog = &windows[button->parent];
+    if (button->id == IDC_SYSTEMSETTING) {
+        create_dialog(SETTING_DIALOG, button->parent, SETTING_TITLE, IDC_MUSIC, IDC_APPLY);
+    } else if (button->id == IDC_APPLY) {
+        struct window *owner = &windows[dialog->parent];
+        int d = button->parent;
+        owner->has_settings = 1;
+        owner->music = control(d, IDC_MUSIC)->value;
+        owner->sound = control(d, IDC_SOUND)->value;
+        owner->accelerate = control(d, IDC_ACCELERATE)->value;
+        dialog->destroyed = 1;
+    } else if (button->id == IDC_LOGIN) {
+        log_login(dialog);
+        dialog->visible = 0;
+        dialog->close_at = now() + 1.0;
+    }
+}
+
+intptr_t FindWindowW(const wchar16 *class_name, const wchar16 *window_name)
+{
+    int i;
+    char dir[1024];
+    (void)class_name;
+    if (!window_name) return 0;
+    for (i = 0; i < window_count; i++)
+        if (windows[i].kind != CONTROL && lookup(HANDLE_BASE + i) && wequal(window_name, windows[i].text))
+            return HANDLE_BASE + i;
+    if (wequal(window_name, LOGIN_TITLE) && take_request(dir, sizeof dir)) {
+        i = create_dialog(LOGIN_DIALOG, -1, LOGIN_TITLE, IDC_ACCOUNT, IDC_LOGIN);
+        if (i < 0) return 0;
+        snprintf(windows[i].dir, sizeof windows[i].dir, "%s", dir);
+        return HANDLE_BASE + i;
+    }
+    return 0;
+}
+
+intptr_t GetDlgItem(intptr_t dialog, int id)
+{
+    struct window *c;
+    if (!lookup(dialog)) return 0;
+    c = control(dialog - HANDLE_BASE, id);
+    return c ? HANDLE_BASE + (c - windows) : 0;
+}
+
+intptr_t SendMessageW(intptr_t handle, int message, intptr_t wparam, intptr_t lparam)
+{
+    struct window *w = lookup(handle);
+    if (!w) return 0;
+    switch (message) {
+    case WM_SETTEXT: {
+        const wchar16 *text = (const wchar16 *)lparam;
+        size_t n = text ? wlen(text) : 0;
+        if (n > 255) n = 255;
+        memcpy(w->text, text, n * sizeof *text);
+        w->text[n] = 0;
+        return 1;
+    }
+    case BM_SETCHECK:
+    case CB_SETCURSEL:
+        w->value = (long)wparam;
+        return wparam;
+    case BM_CLICK:
+        click(w);
+        return 0;
+    }
+    return 0;
+}
+
+int PostMessageW(intptr_t handle, int message, intptr_t wparam, intptr_t lparam)
+{
+    if (!lookup(handle)) return 0;
+    SendMessageW(handle, message, wparam, lparam);
+    return 1;
+}
+
+int IsWindow(intptr_t handle)
+{
+    return lookup(handle) != NULL;
+}
+
+int IsWindowVisible(intptr_t handle)
+{
+    struct window *w = lookup(handle);
+    return w && w->visible;
+}
+
+int ShowWindow(intptr_t handle, int command)
+{
+    struct window *w = lookup(handle);
+    int was_visible;
+    if (!w) return 0;
+    was_visible = w->visible;
+    w->visible = command != 0;
+    return was_visible;
+}
