@@ -51,9 +51,9 @@ Partial Class frmMainWindow
                 End If
             Case MoveToOptions.Down
                 If (SelectedIndexData.Length - 1 <> SelectedIndexData(SelectedIndexData.Length - 1) - SelectedIndexData(0)) Then
-                    InsertIndex = (SelectedIndexData(SelectedIndexData.Length - 1)) - (SelectedIndexData.Length - 1) + 1
+                    InsertIndex = (SelectedIndexData(SelectedIndexData.Length - 1)) - (SelectedIndexData.Length - 1)
                 Else
-                    InsertIndex = (SelectedIndexData(SelectedIndexData.Length - 1)) - (SelectedIndexData.Length - 1) + 2
+                    InsertIndex = (SelectedIndexData(SelectedIndexData.Length - 1)) - (SelectedIndexData.Length - 1) + 1
                 End If
             Case MoveToOptions.Top
                 InsertIndex = 0
