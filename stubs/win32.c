@@ -9,6 +9,7 @@
  * dialog opens it. Clicking its login button appends what the dialog holds to login.log in that
  * folder, hides the dialog and closes it a second later. Windows of other programs are left alone.
  */
+#define _GNU_SOURCE
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -16,6 +17,7 @@
 #include <time.h>
 #include <unistd.h>
 #include <uchar.h>
+#include <dlfcn.h>
 
 typedef uint16_t wchar16;
 
@@ -255,11 +257,44 @@ int IsWindowVisible(intptr_t handle)
     return w && w->visible;
 }
 
+/*
+ * Any other window is one of the program's own, which only Mono's Windows Forms knows. SW_RESTORE
+ * shows it and takes it out of the minimized state, as on Windows: through Mono's embedding API it
+ * lets the form handle for 300 ms what the window manager sends (Application.DoEvents), then sets
+ * its WindowState to Normal and Visible to True.
+ */
+static int restore_mono_window(intptr_t handle)
+{
+    typedef void *(*image_fn)(const char *);
+    typedef void *(*class_fn)(void *, const char *, const char *);
+    typedef void *(*method_fn)(void *, const char *, int);
+    typedef void *(*invoke_fn)(void *, void *, void **, void **);
+    image_fn image_loaded = (image_fn)dlsym(RTLD_DEFAULT, "mono_image_loaded");
+    class_fn class_from_name = (class_fn)dlsym(RTLD_DEFAULT, "mono_class_from_name");
+    method_fn method_from_name = (method_fn)dlsym(RTLD_DEFAULT, "mono_class_get_method_from_name");
+    invoke_fn invoke = (invoke_fn)dlsym(RTLD_DEFAULT, "mono_runtime_invoke");
+    void *forms, *form, *args[1];
+    int normal = 0, visible = 1, i;
+    if (!image_loaded || !(forms = image_loaded("System.Windows.Forms"))) return 0;
+    for (i = 0; i < 30; i++) {
+        invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Application"), "DoEvents", 0), NULL, NULL, NULL);
+        usleep(10000);
+    }
+    args[0] = &handle;
+    form = invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Control"), "FromHandle", 1), NULL, args, NULL);
+    if (!form) return 0;
+    args[0] = &normal;
+    invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Form"), "set_WindowState", 1), form, args, NULL);
+    args[0] = &visible;
+    invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Control"), "set_Visible", 1), form, args, NULL);
+    return 1;
+}
+
 int ShowWindow(intptr_t handle, int command)
 {
     struct window *w = lookup(handle);
     int was_visible;
-    if (!w) return 0;
+    if (!w) return command == 9 ? restore_mono_window(handle) : 0;
     was_visible = w->visible;
     w->visible = command != 0;
     return was_visible;

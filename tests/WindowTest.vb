@@ -68,6 +68,18 @@ Public MustInherit Class WindowTest
         End Using
     End Function
 
+    ''' <summary>
+    ''' Lets the window system catch up (a window manager minimizes asynchronously), for up to 5 s.
+    ''' </summary>
+    Friend Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim watch = Stopwatch.StartNew()
+        Do Until condition() OrElse watch.ElapsedMilliseconds > 5000
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return condition()
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
             form.Close()
