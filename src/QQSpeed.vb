@@ -90,15 +90,15 @@ Namespace Tencent.Games
         End Function
 
         Private Shared Sub SetText(ByVal dialog As IntPtr, ByVal id As Integer, ByVal text As String)
-            SendMessage(GetDlgItem(dialog, id), WM_SETTEXT, IntPtr.Zero, text)
+            NativeMethods.SendMessage(GetDlgItem(dialog, id), WM_SETTEXT, IntPtr.Zero, text)
         End Sub
 
         Private Shared Sub SetCheck(ByVal dialog As IntPtr, ByVal id As Integer, ByVal checked As Boolean)
-            SendMessage(GetDlgItem(dialog, id), BM_SETCHECK, New IntPtr(If(checked, 1, 0)), IntPtr.Zero)
+            NativeMethods.SendMessage(GetDlgItem(dialog, id), BM_SETCHECK, New IntPtr(If(checked, 1, 0)), IntPtr.Zero)
         End Sub
 
         Private Shared Sub SelectItem(ByVal dialog As IntPtr, ByVal id As Integer, ByVal index As Integer)
-            SendMessage(GetDlgItem(dialog, id), CB_SETCURSEL, New IntPtr(index), IntPtr.Zero)
+            NativeMethods.SendMessage(GetDlgItem(dialog, id), CB_SETCURSEL, New IntPtr(index), IntPtr.Zero)
         End Sub
 
         Private Shared Sub Click(ByVal dialog As IntPtr, ByVal id As Integer)

@@ -69,18 +69,18 @@ Public MustInherit Class WindowTest
     End Function
 
     ''' <summary>
-    ''' Lets the window system catch up (a window manager minimizes asynchronously), for up to 5 s.
+    ''' Lets the window system and the login thread catch up, for up to 5 s unless told otherwise.
     ''' </summary>
-    Friend Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+    Friend Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal milliseconds As Integer = 5000) As Boolean
         Dim watch = Stopwatch.StartNew()
-        Do Until condition() OrElse watch.ElapsedMilliseconds > 5000
+        Do Until condition() OrElse watch.ElapsedMilliseconds > milliseconds
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
         Return condition()
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
             form.Close()
         Next
