@@ -1,7 +1,8 @@
 /*
  * Stand-in for the Windows DLLs the program calls, for running it under Mono, where user32.dll does
- * not exist. It is not Windows and not the game client: Mono maps user32.dll to this library
- * (src/App.config, dllmap, ignored on Windows).
+ * not exist and kernel32.dll lacks the profile functions. It is not Windows and not the game
+ * client: Mono maps user32.dll and kernel32.dll to this library (src/App.config, dllmap, ignored on
+ * Windows).
  *
  * Its only windows are those of a stand-in game client: a login dialog and a settings dialog, with
  * the controls the program sets. The client's starter (stubs/client/QQSpeed.exe) asks for the login
@@ -298,4 +299,196 @@ int ShowWindow(intptr_t handle, int command)
     was_visible = w->visible;
     w->visible = command != 0;
     return was_visible;
+}
+
+/*
+ * kernel32's profile functions that IniFile calls to read Tools.ini. Mono passes the strings of
+ * VB's Declare Unicode as UTF-8 and copies the buffer back from UTF-8, so text stays UTF-8 here,
+ * while lengths are counted in UTF-16 characters as Windows counts them. Sections and keys are
+ * matched without regard to case; a missing file, section or key gives the default. A path may
+ * use '\' as Windows paths do.
+ */
+static char *read_ini(const char *file_name)
+{
+    char path[4096], *text;
+    size_t i, n;
+    long size;
+    FILE *f;
+    for (i = 0; file_name[i] && i < sizeof path - 1; i++) path[i] = file_name[i] == '\\' ? '/' : file_name[i];
+    path[i] = 0;
+    if (!(f = fopen(path, "rb"))) return NULL;
+    fseek(f, 0, SEEK_END);
+    size = ftell(f);
+    fseek(f, 0, SEEK_SET);
+    text = malloc(size + 1);
+    n = fread(text, 1, size, f);
+    text[n] = 0;
+    fclose(f);
+    if (n >= 3 && memcmp(text, "\xEF\xBB\xBF", 3) == 0) memmove(text, text + 3, n - 2);
+    return text;
+}
+
+/* Trims a [start, end) range of spaces and tabs. */
+static void trim(char **start, char **end)
+{
+    while (*start < *end && (**start == ' ' || **start == '\t')) (*start)++;
+    while (*end > *start && ((*end)[-1] == ' ' || (*end)[-1] == '\t' || (*end)[-1] == '\r')) (*end)--;
+}
+
+static int same_name(const char *start, const char *end, const char *name)
+{
+    size_t n = strlen(name);
+    return (size_t)(end - start) == n && strncasecmp(start, name, n) == 0;
+}
+
+/* Calls found(section, section end, key, key end, value, value end) for each line of the file. */
+static void each_entry(char *text, int (*found)(char *, char *, char *, char *, char *, char *, void *), void *state)
+{
+    char *line = text, *section = NULL, *section_end = NULL;
+    while (line && *line) {
+        char *next = strchr(line, '\n'), *end = next ? next : line + strlen(line), *equals;
+        trim(&line, &end);
+        if (line < end && *line == '[' && end[-1] == ']') {
+            section = line + 1;
+            section_end = end - 1;
+            trim(&section, &section_end);
+            if (found(section, section_end, NULL, NULL, NULL, NULL, state)) return;
+        } else if (section && line < end && *line != ';' && (equals = memchr(line, '=', end - line))) {
+            char *key_end = equals, *value = equals + 1;
+            trim(&line, &key_end);
+            trim(&value, &end);
+            if (found(section, section_end, line, key_end, value, end, state)) return;
+        }
+        line = next ? next + 1 : NULL;
+    }
+}
+
+static int utf16_length(const char *s, size_t n)
+{
+    int count = 0;
+    size_t i;
+    for (i = 0; i < n; i++) {
+        unsigned char c = s[i];
+        if ((c & 0xC0) != 0x80) count += c >= 0xF0 ? 2 : 1;
+    }
+    return count;
+}
+
+/* How many bytes of s fit in room bytes without cutting a character. */
+static size_t fitting(const char *s, size_t n, size_t room)
+{
+    if (n <= room) return n;
+    while (room > 0 && ((unsigned char)s[room] & 0xC0) == 0x80) room--;
+    return room;
+}
+
+/*
+ * Mono copies every Declare string argument back from only as many UTF-8 bytes as the string has
+ * characters, which fails on Chinese text ("Partial byte sequence"). So a non-ASCII argument is
+ * replaced in its own buffer by an ASCII token of that many bytes, which Mono copies back into the
+ * caller's variable, and the token stands for the text when IniFile passes it again (as its
+ * buffer-growing loops do).
+ */
+#define TOKENS 31
+static struct { char *token, *text; } tokens[TOKENS];
+static int next_token;
+
+static const char *argument(char *s)
+{
+    size_t n, chars;
+    int i;
+    if (!s) return NULL;
+    for (i = 0; i < TOKENS; i++)
+        if (tokens[i].token && strcmp(tokens[i].token, s) == 0) return tokens[i].text;
+    n = strlen(s);
+    chars = utf16_length(s, n);
+    if (chars == n) return s;
+    i = next_token++ % TOKENS;
+    free(tokens[i].token);
+    free(tokens[i].text);
+    tokens[i].text = strdup(s);
+    memset(s, 0x1F, chars);
+    s[0] = 0x01 + i;
+    s[chars] = 0;
+    tokens[i].token = strdup(s);
+    return tokens[i].text;
+}
+
+struct names { char *buffer; size_t used, room; int full; };
+
+static int add_section_name(char *section, char *section_end, char *key, char *key_end, char *value, char *value_end, void *state)
+{
+    struct names *names = state;
+    size_t n = section_end - section, take;
+    (void)key; (void)key_end; (void)value; (void)value_end;
+    if (key) return 0;
+    take = fitting(section, n, names->room > names->used + 1 ? names->room - names->used - 1 : 0);
+    memcpy(names->buffer + names->used, section, take);
+    names->used += take;
+    names->buffer[names->used++] = 0;
+    if (take < n) names->full = 1;
+    return names->full;
+}
+
+int GetPrivateProfileSectionNamesW(char *buffer, int size, char *file_name)
+{
+    struct names names = { buffer, 0, size > 1 ? (size_t)size - 1 : 0, 0 };
+    char *text = read_ini(argument(file_name));
+    if (size <= 0) return 0;
+    if (text) each_entry(text, add_section_name, &names);
+    free(text);
+    buffer[names.used] = 0;
+    if (names.full) {
+        /* Emptied, so that Mono gives IniFile back a buffer as long as it was, which its loop compares. */
+        memset(buffer, 0, size);
+        return size - 2;
+    }
+    return utf16_length(buffer, names.used);
+}
+
+struct lookup_key { const char *section, *key; char *value, *value_end; };
+
+static int match_key(char *section, char *section_end, char *key, char *key_end, char *value, char *value_end, void *state)
+{
+    struct lookup_key *wanted = state;
+    if (!key || !same_name(section, section_end, wanted->section) || !same_name(key, key_end, wanted->key)) return 0;
+    wanted->value = value;
+    wanted->value_end = value_end;
+    return 1;
+}
+
+int GetPrivateProfileStringW(char *section, char *key, char *default_value, char *buffer, int size, char *file_name)
+{
+    struct lookup_key wanted = { section ? argument(section) : "", key ? argument(key) : "", NULL, NULL };
+    char *text = read_ini(argument(file_name));
+    const char *value = default_value ? argument(default_value) : "";
+    size_t n = strlen(value), take;
+    if (size <= 0) { free(text); return 0; }
+    if (text) each_entry(text, match_key, &wanted);
+    if (wanted.value) {
+        value = wanted.value;
+        n = wanted.value_end - wanted.value;
+    }
+    take = fitting(value, n, (size_t)size - 1);
+    if (take < n) {
+        /* Too small: emptied, as in GetPrivateProfileSectionNamesW. */
+        memset(buffer, 0, size);
+        free(text);
+        return size - 1;
+    }
+    memmove(buffer, value, take);
+    buffer[take] = 0;
+    free(text);
+    return utf16_length(buffer, take);
+}
+
+int GetPrivateProfileIntW(char *section, char *key, int default_value, char *file_name)
+{
+    struct lookup_key wanted = { section ? argument(section) : "", key ? argument(key) : "", NULL, NULL };
+    char *text = read_ini(argument(file_name));
+    int value = default_value;
+    if (text) each_entry(text, match_key, &wanted);
+    if (wanted.value) value = (int)strtol(wanted.value, NULL, 10);
+    free(text);
+    return value;
 }
