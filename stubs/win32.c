@@ -8,7 +8,8 @@
  * the controls the program sets. The client's starter (stubs/client/QQSpeed.exe) asks for the login
  * dialog by writing its folder into $HOME/.standin-client-request; the next FindWindowW for the
  * dialog opens it. Clicking its login button appends what the dialog holds to login.log in that
- * folder, hides the dialog and closes it a second later. Windows of other programs are left alone.
+ * folder, hides the dialog and closes it a second later. Of the program's own windows, which Mono
+ * keeps, ShowWindow only restores (see restore_mono_window); other calls on them do nothing.
  */
 #define _GNU_SOURCE
 #include <stdint.h>
@@ -274,11 +275,12 @@ static int restore_mono_window(intptr_t handle)
     class_fn class_from_name = (class_fn)dlsym(RTLD_DEFAULT, "mono_class_from_name");
     method_fn method_from_name = (method_fn)dlsym(RTLD_DEFAULT, "mono_class_get_method_from_name");
     invoke_fn invoke = (invoke_fn)dlsym(RTLD_DEFAULT, "mono_runtime_invoke");
-    void *forms, *form, *args[1];
+    void *forms, *form, *do_events, *args[1];
     int normal = 0, visible = 1, i;
     if (!image_loaded || !(forms = image_loaded("System.Windows.Forms"))) return 0;
+    do_events = method_from_name(class_from_name(forms, "System.Windows.Forms", "Application"), "DoEvents", 0);
     for (i = 0; i < 30; i++) {
-        invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Application"), "DoEvents", 0), NULL, NULL, NULL);
+        invoke(do_events, NULL, NULL, NULL);
         usleep(10000);
     }
     args[0] = &handle;
