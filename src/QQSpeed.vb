@@ -72,10 +72,11 @@ Namespace Tencent.Games
         End Property
 
         ''' <summary>
-        ''' Starts the client and returns its login dialog, or Nothing when the dialog does not open
-        ''' within 10 s.
+        ''' Starts the client and returns its login dialog, or Nothing when the client is not installed
+        ''' or the dialog does not open within 10 s.
         ''' </summary>
         Public Shared Function Startup() As LoginDialog
+            If InstallDirectory Is Nothing Then Return Nothing
             Dim startInfo As New ProcessStartInfo(Path.Combine(InstallDirectory, StarterFileName))
             startInfo.WorkingDirectory = InstallDirectory
             startInfo.UseShellExecute = False

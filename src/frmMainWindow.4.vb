@@ -35,6 +35,8 @@ Partial Friend Class frmMainWindow
 				pnt.Y = scr.Height - Me.Height
 			End If
 
+			' Mono centres a CenterScreen form after Load, so the saved place is kept as a manual one.
+			Me.StartPosition = FormStartPosition.Manual
 			Me.Location = pnt
 		End If
 		If SettingsStorager.Contains("MainWindow.TopMost") Then Me.TopMost = SettingsStorager.ReadBoolean("MainWindow.TopMost")
@@ -112,7 +114,7 @@ Partial Friend Class frmMainWindow
     ''' </summary>
     Private Sub EnableColumnSort()
         If disabledColumnSort Then
-            ' Nonclickable headers raise no ColumnClick, so sorting cannot be started from them.
+            ' A non-clickable header turns sorting off; lvAccounts_ColumnClick checks the style.
             lvAccounts.HeaderStyle = ColumnHeaderStyle.Nonclickable
         Else
             lvAccounts.HeaderStyle = ColumnHeaderStyle.Clickable

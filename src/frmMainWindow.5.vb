@@ -195,9 +195,11 @@ Partial Class frmMainWindow
     End Sub
 
     Private Sub ResetEdit()
+        ' Set here too, so that Ctrl+I follows read-only mode before the File menu is opened.
+        mnuImportAccounts.Enabled = Not disabledEdit
         If disabledEdit Then
             DisableEditControls()
-            ' A non-clickable header raises no ColumnClick, so sorting is blocked as well.
+            ' A non-clickable header blocks sorting as well (see lvAccounts_ColumnClick).
             lvAccounts.HeaderStyle = ColumnHeaderStyle.Nonclickable
         Else
             EnableEditControls()
@@ -801,6 +803,8 @@ Partial Class frmMainWindow
 #Region " ListView Column Click Events "
 
     Private Sub lvAccounts_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvAccounts.ColumnClick
+        ' Sorting is off while the header is non-clickable, which Mono still reports clicks from.
+        If lvAccounts.HeaderStyle = ColumnHeaderStyle.Nonclickable Then Exit Sub
         ' These Static values persist between clicks. Clicking the same column again reverses the
         ' order; a new column always starts with sortOrder False.
         Static objSortCol As Integer = -1

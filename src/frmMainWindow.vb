@@ -22,6 +22,9 @@ Partial Friend Class frmMainWindow
 			' designer added no component that needs it.
 			If disposing AndAlso components IsNot Nothing Then
 				components.Dispose()
+				' Mono's NotifyIcon does not join the container it is given; left to its finalizer, it
+				' hangs the end of the program.
+				niTray.Dispose()
 			End If
 		Finally
 			MyBase.Dispose(disposing)

@@ -263,7 +263,10 @@ int IsWindowVisible(intptr_t handle)
  * Any other window is one of the program's own, which only Mono's Windows Forms knows. SW_RESTORE
  * shows it and takes it out of the minimized state, as on Windows: through Mono's embedding API it
  * lets the form handle for 300 ms what the window manager sends (Application.DoEvents), then sets
- * its WindowState to Normal and Visible to True.
+ * its WindowState to Normal and Visible to True. Should the form be closed in those 300 ms, the
+ * quit message that closing the main form posts has been taken by DoEvents, where the program's
+ * message loop never sees it, so it is posted again (to Mono's own hidden window, which outlives
+ * the form) and the form is left alone.
  */
 static int restore_mono_window(intptr_t handle)
 {
@@ -271,25 +274,39 @@ static int restore_mono_window(intptr_t handle)
     typedef void *(*class_fn)(void *, const char *, const char *);
     typedef void *(*method_fn)(void *, const char *, int);
     typedef void *(*invoke_fn)(void *, void *, void **, void **);
+    typedef void *(*pointer_fn)(void *);
     image_fn image_loaded = (image_fn)dlsym(RTLD_DEFAULT, "mono_image_loaded");
     class_fn class_from_name = (class_fn)dlsym(RTLD_DEFAULT, "mono_class_from_name");
     method_fn method_from_name = (method_fn)dlsym(RTLD_DEFAULT, "mono_class_get_method_from_name");
     invoke_fn invoke = (invoke_fn)dlsym(RTLD_DEFAULT, "mono_runtime_invoke");
-    void *forms, *form, *do_events, *args[1];
-    int normal = 0, visible = 1, i;
+    pointer_fn unbox = (pointer_fn)dlsym(RTLD_DEFAULT, "mono_object_unbox");
+    void *forms, *control, *form, *do_events, *is_disposed, *x11, *args[4];
+    int normal = 0, visible = 1, quit = 0x12, i;
+    intptr_t foster = 0, zero = 0;
     if (!image_loaded || !(forms = image_loaded("System.Windows.Forms"))) return 0;
+    control = class_from_name(forms, "System.Windows.Forms", "Control");
     do_events = method_from_name(class_from_name(forms, "System.Windows.Forms", "Application"), "DoEvents", 0);
+    is_disposed = method_from_name(control, "get_IsDisposed", 0);
+    args[0] = &handle;
+    form = invoke(method_from_name(control, "FromHandle", 1), NULL, args, NULL);
+    if (!form) return 0;
     for (i = 0; i < 30; i++) {
         invoke(do_events, NULL, NULL, NULL);
+        if (*(char *)unbox(invoke(is_disposed, form, NULL, NULL))) {
+            x11 = class_from_name(forms, "System.Windows.Forms", "XplatUIX11");
+            ((void (*)(void *, void *, void *))dlsym(RTLD_DEFAULT, "mono_field_static_get_value"))(
+                ((void *(*)(void *, void *))dlsym(RTLD_DEFAULT, "mono_class_vtable"))(((void *(*)(void))dlsym(RTLD_DEFAULT, "mono_domain_get"))(), x11),
+                ((void *(*)(void *, const char *))dlsym(RTLD_DEFAULT, "mono_class_get_field_from_name"))(x11, "FosterParent"), &foster);
+            args[0] = &foster, args[1] = &quit, args[2] = &zero, args[3] = &zero;
+            invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "XplatUI"), "PostMessage", 4), NULL, args, NULL);
+            return 0;
+        }
         usleep(10000);
     }
-    args[0] = &handle;
-    form = invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Control"), "FromHandle", 1), NULL, args, NULL);
-    if (!form) return 0;
     args[0] = &normal;
     invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Form"), "set_WindowState", 1), form, args, NULL);
     args[0] = &visible;
-    invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "Control"), "set_Visible", 1), form, args, NULL);
+    invoke(method_from_name(control, "set_Visible", 1), form, args, NULL);
     return 1;
 }
 
