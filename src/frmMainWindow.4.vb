@@ -157,7 +157,9 @@ Partial Friend Class frmMainWindow
 
         ' The window is shown and restored to normal before its bounds are read, because a
         ' minimized window reports a location of -32000,-32000, which would be saved and reloaded
-        ' off-screen.
+        ' off-screen. Hiding on minimize (frmMain_Resize) is unhooked first: under Mono the Resize that
+        ' Show raises still reads Minimized, and hiding again there would save the bars as hidden.
+        RemoveHandler Resize, AddressOf frmMain_Resize
         Show()
         WindowState = FormWindowState.Normal
 

@@ -59,7 +59,7 @@ Public Class GameTests
 
     <Fact> Public Sub ALoginDialogThatDoesNotOpenIsReportedAndStopEndsTheRun()
         StoreAccounts(NewAccount("10001"), NewAccount("10002"))
-        Install(Path.Combine(_client, "missing"))
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Tencent\QQSpeed", False)
         Dim form = Driver.StartMainWindow()
         form.mnuMinimize.PerformClick()
         SelectRows(form, 0, 1)
@@ -70,6 +70,7 @@ Public Class GameTests
         Assert.True(RunFinished(form))
         Assert.Equal("选定 2 个账号", form.labStatus.Text)
         Assert.False(form.barLoginProgress.Visible)
+        Directory.Delete(QQSpeed.UserDirectory, True)
     End Sub
 
     <Fact> Public Sub KeyTranslationsAreAddedResetAppliedAndRemoved()

@@ -77,6 +77,7 @@ Public Class ListTests
         Assert.Equal(ColumnHeaderStyle.Nonclickable, form.lvAccounts.HeaderStyle)
         form = Restart(form)
         Assert.Equal(ColumnHeaderStyle.Nonclickable, form.lvAccounts.HeaderStyle)
+        Raise(form.lvAccounts, "OnColumnClick", New ColumnClickEventArgs(ColumnIndices.QQNumber))
         Assert.Equal({"a", "b", "c"}, Column(form, ColumnIndices.Nickname))
     End Sub
 
@@ -123,7 +124,7 @@ Public Class ListTests
     <Fact> Public Sub BirthdaysColourRowsAndTheLabelSelectsThem()
         Dim today = DateToString(Now.Date.AddYears(-20))
         Dim soon = DateToString(Now.Date.AddDays(2).AddYears(-20))
-        StoreAccounts(NewAccount("1", birthday:=soon), NewAccount("2", birthday:=today), NewAccount("3"), NewAccount("4", birthday:=DateToString(Now.Date.AddYears(1))))
+        StoreAccounts(NewAccount("1", birthday:=soon), NewAccount("2", birthday:=today), NewAccount("3"), NewAccount("4", birthday:=DateToString(Now.Date.AddYears(1))), NewAccount("5"))
         Dim form = Driver.StartMainWindow()
         Assert.Equal("1 个账号今天生日", form.labBirthdays.Text)
         Assert.Equal({Color.SeaGreen, Color.Pink}, {form.lvAccounts.Items(1).BackColor, form.lvAccounts.Items(3).BackColor})
@@ -131,6 +132,10 @@ Public Class ListTests
         form.labBirthdays.PerformClick()
         Assert.Equal({1}, form.lvAccounts.SelectedIndices.Cast(Of Integer)())
 
+        ' A delete while the birthday balloon shows shows it again.
+        SelectRows(form, 4)
+        Drive(Sub() form.btnDeleteAccount.PerformClick(), Sub(d) d.Answer(DialogResult.OK))
+        Assert.True(form.niTray.Visible)
         SelectRows(form, 1)
         Drive(Sub() form.btnDeleteAccount.PerformClick(), Sub(d) d.Answer(DialogResult.OK))
         Assert.Equal("1 个账号将近生日", form.labBirthdays.Text)

@@ -15,10 +15,12 @@ Public Class ViewTests
         form.cboNetwork.SelectedIndex = 2
         form.chkSystemSetting.Checked = True
         form.chkMusic.Checked = False
+        form.Location = New Point(120, 90)
         Assert.False(form.barAccountTools.Visible)
         Assert.True(form.SptContainer.Panel2Collapsed)
 
         form = Restart(form)
+        Assert.Equal(New Point(120, 90), form.Location)
         Assert.False(form.barAccountTools.Visible)
         Assert.False(form.barStatus.Visible)
         Assert.True(form.SptContainer.Panel2Collapsed)
@@ -44,24 +46,30 @@ Public Class ViewTests
         Assert.True(WaitFor(Function() Not form.Visible))
         ShowMainWindow()
         Assert.True(WaitFor(Function() form.Visible AndAlso form.WindowState = FormWindowState.Normal))
+
+        form.WindowState = FormWindowState.Minimized
+        Assert.True(WaitFor(Function() Not form.Visible))
+        form.cmAppExit.PerformClick()
+        form = Driver.StartMainWindow()
+        Assert.True(form.barAccountTools.Visible AndAlso form.barStatus.Visible)
     End Sub
 
     <Fact> Public Sub ReadOnlyModeLocksEditingUntilTurnedOff()
-        StoreAccounts(NewAccount("1"), NewAccount("2"))
+        StoreAccounts(NewAccount("2"), NewAccount("1"))
         Dim form = Driver.StartMainWindow()
         form.mnuDisableEdit.PerformClick()
         form = Restart(form)
-        SelectRows(form, 0)
-        form.mnuFile.ShowDropDown()
-        form.mnuFile.HideDropDown()
-        Assert.Equal({False, False, False, False}, {form.btnAddAccount.Enabled, form.btnDeleteAccount.Enabled, form.btnMoveDown.Enabled, form.mnuImportAccounts.Enabled})
+        SelectRows(form, 1)
+        Assert.Equal({False, False, False, False}, {form.btnAddAccount.Enabled, form.btnDeleteAccount.Enabled, form.btnMoveUp.Enabled, form.mnuImportAccounts.Enabled})
         Assert.Equal(ColumnHeaderStyle.Nonclickable, form.lvAccounts.HeaderStyle)
+        Raise(form.lvAccounts, "OnColumnClick", New ColumnClickEventArgs(ColumnIndices.QQNumber))
+        Assert.Equal({"2", "1"}, Column(form, ColumnIndices.QQNumber))
         Dim messages = Drive(Sub() Raise(form.lvAccounts, "OnKeyDown", New KeyEventArgs(Keys.Delete)), Sub(d) Return)
         Assert.Empty(messages)
         Assert.Equal(2, form.lvAccounts.Items.Count)
 
         form.mnuDisableEdit.PerformClick()
-        Assert.True(form.btnAddAccount.Enabled)
+        Assert.True(form.btnAddAccount.Enabled AndAlso form.mnuImportAccounts.Enabled)
         Assert.Equal(ColumnHeaderStyle.Clickable, form.lvAccounts.HeaderStyle)
     End Sub
 
