@@ -275,11 +275,19 @@ static int restore_mono_window(intptr_t handle)
     typedef void *(*method_fn)(void *, const char *, int);
     typedef void *(*invoke_fn)(void *, void *, void **, void **);
     typedef void *(*pointer_fn)(void *);
+    typedef void *(*domain_fn)(void);
+    typedef void *(*vtable_fn)(void *, void *);
+    typedef void *(*field_fn)(void *, const char *);
+    typedef void (*static_value_fn)(void *, void *, void *);
     image_fn image_loaded = (image_fn)dlsym(RTLD_DEFAULT, "mono_image_loaded");
     class_fn class_from_name = (class_fn)dlsym(RTLD_DEFAULT, "mono_class_from_name");
     method_fn method_from_name = (method_fn)dlsym(RTLD_DEFAULT, "mono_class_get_method_from_name");
     invoke_fn invoke = (invoke_fn)dlsym(RTLD_DEFAULT, "mono_runtime_invoke");
     pointer_fn unbox = (pointer_fn)dlsym(RTLD_DEFAULT, "mono_object_unbox");
+    domain_fn domain_get = (domain_fn)dlsym(RTLD_DEFAULT, "mono_domain_get");
+    vtable_fn class_vtable = (vtable_fn)dlsym(RTLD_DEFAULT, "mono_class_vtable");
+    field_fn field_from_name = (field_fn)dlsym(RTLD_DEFAULT, "mono_class_get_field_from_name");
+    static_value_fn static_get_value = (static_value_fn)dlsym(RTLD_DEFAULT, "mono_field_static_get_value");
     void *forms, *control, *form, *do_events, *is_disposed, *x11, *args[4];
     int normal = 0, visible = 1, quit = 0x12, i;
     intptr_t foster = 0, zero = 0;
@@ -294,10 +302,8 @@ static int restore_mono_window(intptr_t handle)
         invoke(do_events, NULL, NULL, NULL);
         if (*(char *)unbox(invoke(is_disposed, form, NULL, NULL))) {
             x11 = class_from_name(forms, "System.Windows.Forms", "XplatUIX11");
-            ((void (*)(void *, void *, void *))dlsym(RTLD_DEFAULT, "mono_field_static_get_value"))(
-                ((void *(*)(void *, void *))dlsym(RTLD_DEFAULT, "mono_class_vtable"))(((void *(*)(void))dlsym(RTLD_DEFAULT, "mono_domain_get"))(), x11),
-                ((void *(*)(void *, const char *))dlsym(RTLD_DEFAULT, "mono_class_get_field_from_name"))(x11, "FosterParent"), &foster);
-            args[0] = &foster, args[1] = &quit, args[2] = &zero, args[3] = &zero;
+            static_get_value(class_vtable(domain_get(), x11), field_from_name(x11, "FosterParent"), &foster);
+            args[0] = &foster; args[1] = &quit; args[2] = &zero; args[3] = &zero;
             invoke(method_from_name(class_from_name(forms, "System.Windows.Forms", "XplatUI"), "PostMessage", 4), NULL, args, NULL);
             return 0;
         }
