@@ -186,7 +186,7 @@ Partial Class frmMainWindow
         ' is non-clickable then anyway.
         mnuDisableColumnSort.Enabled = Not disabledEdit
         mnuDisableColumnSort.Checked = disabledColumnSort
-        mnuSelectedItemsRemember.Checked = GloablModule.SelectedItemsRemember
+        mnuSelectedItemsRemember.Checked = GlobalModule.SelectedItemsRemember
     End Sub
 
     Private Sub mnuDisableEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDisableEdit.Click
@@ -256,7 +256,7 @@ Partial Class frmMainWindow
     End Sub
 
     Private Sub mnuSelectedItemsRemember_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelectedItemsRemember.Click
-        GloablModule.SelectedItemsRemember = Not GloablModule.SelectedItemsRemember
+        GlobalModule.SelectedItemsRemember = Not GlobalModule.SelectedItemsRemember
     End Sub
 
     Private Sub LoadToolMenuItems()
@@ -301,11 +301,11 @@ Partial Class frmMainWindow
 
         Process = ToolProcess.Start()
 
-        ' Only managed tools are recorded in GloablModule.ManagedTools; unmanaged ones are started
+        ' Only managed tools are recorded in GlobalModule.ManagedTools; unmanaged ones are started
         ' and not tracked.
         If Not ToolProcess.IsUnmanaged Then
             ' Add it to the list of managed tools.
-            GloablModule.ManagedTools.Add(Process)
+            GlobalModule.ManagedTools.Add(Process)
         End If
     End Sub
 

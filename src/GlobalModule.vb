@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 Imports System.Windows.Forms.Control
 
-Friend Module GloablModule
+Friend Module GlobalModule
 
     Private Const SW_RESTORE As Integer = &H9
 
