@@ -220,26 +220,26 @@ Class StorageStream
         If outputStream Is Nothing Then Throw New ArgumentNullException("outputStream")
         If Not outputStream.CanWrite Then Throw New ArgumentException("流不支持写入。", "outputStream")
 
-        Dim buffer() As Byte, byteCount As Long, item As StorageItem, streamPos As Integer
+        Dim buffer() As Byte, byteCount As Long, item As StorageItem, blockSize As Integer
 
         ' Whole records (header, name and data) of live items are written back to back. Deleted
         ' records are left out, so the output has the same layout without gaps, in dictionary
         ' enumeration order.
         buffer = New Byte(0 To _bufferSize - 1) {}
         For Each item In _items.Values
-            streamPos = buffer.Length
+            blockSize = buffer.Length
             ' A record spans 11 + NameLength + DataLength bytes, e.g. 11 + 4 + 20 = 35.
             byteCount = item.EndPosition - item.StartPosition
             _stream.Seek(item.StartPosition, System.IO.SeekOrigin.Begin)
             Do While byteCount > 0
                 ' Only the last chunk shrinks, and CInt cannot overflow because byteCount is then
                 ' below the buffer length.
-                If byteCount < streamPos Then
-                    streamPos = CInt(byteCount)
+                If byteCount < blockSize Then
+                    blockSize = CInt(byteCount)
                 End If
-                _stream.Read(buffer, 0, streamPos)
-                outputStream.Write(buffer, 0, streamPos)
-                byteCount -= streamPos
+                _stream.Read(buffer, 0, blockSize)
+                outputStream.Write(buffer, 0, blockSize)
+                byteCount -= blockSize
             Loop
         Next
     End Sub
@@ -303,11 +303,11 @@ Class StorageStream
                                    ByVal inputStream As System.IO.Stream)
         If _disposed Then Throw New ObjectDisposedException(Nothing, "无法访问已关闭的存储区。")
         If name Is Nothing Then name = String.Empty
-        Dim buffer() As Byte, nameLen As Integer, streamPos As Integer, removeCount As Integer, dataLen As Long, newItem As StorageItem, removedItem As StorageItem, removedName() As Byte
+        Dim buffer() As Byte, nameLen As Integer, index As Integer, removeCount As Integer, blockSize As Integer, dataLen As Long, newItem As StorageItem, removedItem As StorageItem, nameBytes() As Byte
         ' Name length is counted in UTF-8 bytes, not characters. The header holds it in two bytes,
         ' hence the 65535 limit.
-        removedName = System.Text.Encoding.UTF8.GetBytes(name)
-        nameLen = removedName.Length
+        nameBytes = System.Text.Encoding.UTF8.GetBytes(name)
+        nameLen = nameBytes.Length
         If nameLen > 65535 Then Throw New ArgumentException("指定的数据项名称过长。", "name")
         If inputStream Is Nothing Then Throw New ArgumentNullException("inputStream")
         If Not inputStream.CanRead Then Throw New ArgumentException("流不支持读取。", "inputStream")
@@ -323,9 +323,9 @@ Class StorageStream
         ' and the old record is marked deleted only afterwards, so the old data stays intact until
         ' the new record is complete.
         If _items.TryGetValue(name, removedItem) Then
-            While streamPos < removeCount
+            While index < removeCount
                 ' 原来的数据项既可以重新使用，也可以改名
-                newItem = _removedItems(streamPos)
+                newItem = _removedItems(index)
                 ' A deleted record is reused only when name plus data fills it exactly. For
                 ' example, a freed record with a 5-byte name and 100 bytes of data fits a 10-byte
                 ' name with 95 bytes of data.
@@ -336,18 +336,18 @@ Class StorageStream
                     ' 更新数据项的名称
                     If nameLen > 0 Then
                         _stream.Seek(newItem.NamePosition, System.IO.SeekOrigin.Begin)
-                        _stream.Write(removedName, 0, nameLen)
+                        _stream.Write(nameBytes, 0, nameLen)
                     End If
                     ' 更新数据项的数据
                     If dataLen > 0 Then
-                        removeCount = _bufferSize
-                        buffer = New Byte(0 To removeCount - 1) {}
+                        blockSize = _bufferSize
+                        buffer = New Byte(0 To blockSize - 1) {}
                         _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                         Do While dataLen > 0
-                            If dataLen < removeCount Then removeCount = CInt(dataLen)
-                            inputStream.Read(buffer, 0, removeCount)
-                            _stream.Write(buffer, 0, removeCount)
-                            dataLen -= removeCount
+                            If dataLen < blockSize Then blockSize = CInt(dataLen)
+                            inputStream.Read(buffer, 0, blockSize)
+                            _stream.Write(buffer, 0, blockSize)
+                            dataLen -= blockSize
                         Loop
                     End If
                     ' 在重新命名的数据项中写入新的结构
@@ -362,10 +362,10 @@ Class StorageStream
                     _items(name) = newItem
                     ' The old record takes over the list slot of the record just reused, so the
                     ' free list keeps its length.
-                    _removedItems(streamPos) = removedItem
+                    _removedItems(index) = removedItem
                     Return
                 End If
-                streamPos += 1
+                index += 1
             End While
             ' No deleted record fits exactly, so the record is appended at the current end.
             newItem = New StorageItem(_endPosition)
@@ -377,16 +377,16 @@ Class StorageStream
             ' only after the data is written, an interrupted write is never read back as a live
             ' item.
             _stream.Write(newItem.GetStruct(True), 0, 11)
-            If nameLen > 0 Then _stream.Write(removedName, 0, nameLen)
+            If nameLen > 0 Then _stream.Write(nameBytes, 0, nameLen)
             If dataLen > 0 Then
-                removeCount = _bufferSize
-                buffer = New Byte(0 To removeCount - 1) {}
+                blockSize = _bufferSize
+                buffer = New Byte(0 To blockSize - 1) {}
                 _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                 Do While dataLen > 0
-                    If dataLen < removeCount Then removeCount = CInt(dataLen)
-                    inputStream.Read(buffer, 0, removeCount)
-                    _stream.Write(buffer, 0, removeCount)
-                    dataLen -= removeCount
+                    If dataLen < blockSize Then blockSize = CInt(dataLen)
+                    inputStream.Read(buffer, 0, blockSize)
+                    _stream.Write(buffer, 0, blockSize)
+                    dataLen -= blockSize
                 Loop
             End If
             _stream.Seek(newItem.StartPosition, System.IO.SeekOrigin.Begin)
@@ -403,9 +403,9 @@ Class StorageStream
         Else
             ' For a new name, a reused record leaves the free list; otherwise the record is
             ' appended.
-            While streamPos < removeCount
+            While index < removeCount
                 ' 可以在下面使用一个数据项
-                newItem = _removedItems(streamPos)
+                newItem = _removedItems(index)
                 If newItem.CanReuse(nameLen, dataLen) Then
                     ' 这个项目可以重用
                     newItem.NameLength = nameLen
@@ -413,18 +413,18 @@ Class StorageStream
                     ' 更新数据项的名称
                     If nameLen > 0 Then
                         _stream.Seek(newItem.NamePosition, System.IO.SeekOrigin.Begin)
-                        _stream.Write(removedName, 0, nameLen)
+                        _stream.Write(nameBytes, 0, nameLen)
                     End If
                     ' 更新数据项的数据
                     If dataLen > 0 Then
-                        removeCount = _bufferSize
-                        buffer = New Byte(0 To removeCount - 1) {}
+                        blockSize = _bufferSize
+                        buffer = New Byte(0 To blockSize - 1) {}
                         _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                         Do While dataLen > 0
-                            If dataLen < removeCount Then removeCount = CInt(dataLen)
-                            inputStream.Read(buffer, 0, removeCount)
-                            _stream.Write(buffer, 0, removeCount)
-                            dataLen -= removeCount
+                            If dataLen < blockSize Then blockSize = CInt(dataLen)
+                            inputStream.Read(buffer, 0, blockSize)
+                            _stream.Write(buffer, 0, blockSize)
+                            dataLen -= blockSize
                         Loop
                     End If
                     ' 写入新的结构数据项重命名
@@ -433,10 +433,10 @@ Class StorageStream
                     _stream.Flush()
                     _items.Add(name, newItem)
                     ' The reused record is no longer free.
-                    _removedItems.RemoveAt(streamPos)
+                    _removedItems.RemoveAt(index)
                     Return
                 End If
-                streamPos += 1
+                index += 1
             End While
             newItem = New StorageItem(_endPosition)
             newItem.NameLength = nameLen
@@ -444,16 +444,16 @@ Class StorageStream
             ' 写入数据项
             _stream.Seek(newItem.StartPosition, System.IO.SeekOrigin.Begin)
             _stream.Write(newItem.GetStruct(True), 0, 11)
-            If nameLen > 0 Then _stream.Write(removedName, 0, nameLen)
+            If nameLen > 0 Then _stream.Write(nameBytes, 0, nameLen)
             If dataLen > 0 Then
-                removeCount = _bufferSize
-                buffer = New Byte(0 To removeCount - 1) {}
+                blockSize = _bufferSize
+                buffer = New Byte(0 To blockSize - 1) {}
                 _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                 Do While dataLen > 0
-                    If dataLen < removeCount Then removeCount = CInt(dataLen)
-                    inputStream.Read(buffer, 0, removeCount)
-                    _stream.Write(buffer, 0, removeCount)
-                    dataLen -= removeCount
+                    If dataLen < blockSize Then blockSize = CInt(dataLen)
+                    inputStream.Read(buffer, 0, blockSize)
+                    _stream.Write(buffer, 0, blockSize)
+                    dataLen -= blockSize
                 Loop
             End If
             _stream.Seek(newItem.StartPosition, System.IO.SeekOrigin.Begin)
@@ -482,9 +482,9 @@ Class StorageStream
                                    ByVal count As Long)
         If _disposed Then Throw New ObjectDisposedException(Nothing, "无法访问已关闭的存储区。")
         If name Is Nothing Then name = String.Empty
-        Dim buffer() As Byte, nameLen As Integer, streamPos As Integer, removeCount As Integer, newItem As StorageItem, removedItem As StorageItem, removedName() As Byte
-        removedName = System.Text.Encoding.UTF8.GetBytes(name)
-        nameLen = removedName.Length
+        Dim buffer() As Byte, nameLen As Integer, index As Integer, removeCount As Integer, blockSize As Integer, newItem As StorageItem, removedItem As StorageItem, nameBytes() As Byte
+        nameBytes = System.Text.Encoding.UTF8.GetBytes(name)
+        nameLen = nameBytes.Length
         If nameLen > 65535 Then Throw New ArgumentException("指定的数据项名称过长。", "name")
         If inputStream Is Nothing Then Throw New ArgumentNullException("inputStream")
         If Not inputStream.CanRead Then Throw New ArgumentException("流不支持读取。", "inputStream")
@@ -500,9 +500,9 @@ Class StorageStream
         ' The steps and their order match the overload above, with count in place of the remaining
         ' input length.
         If _items.TryGetValue(name, removedItem) Then
-            While streamPos < removeCount
+            While index < removeCount
                 ' 原来的数据项既可以重新使用，也可以改名
-                newItem = _removedItems(streamPos)
+                newItem = _removedItems(index)
                 ' An exact fit is required, with name length plus count equal to the old total.
                 If newItem.CanReuse(nameLen, count) Then
                     ' 该数据项可以重用
@@ -512,18 +512,18 @@ Class StorageStream
                     ' 更新数据项的名称
                     If nameLen > 0 Then
                         _stream.Seek(newItem.NamePosition, System.IO.SeekOrigin.Begin)
-                        _stream.Write(removedName, 0, nameLen)
+                        _stream.Write(nameBytes, 0, nameLen)
                     End If
                     ' 更新数据项的数据
                     If count > 0 Then
-                        removeCount = _bufferSize
-                        buffer = New Byte(0 To removeCount - 1) {}
+                        blockSize = _bufferSize
+                        buffer = New Byte(0 To blockSize - 1) {}
                         _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                         Do While count > 0
-                            If count < removeCount Then removeCount = CInt(count)
-                            inputStream.Read(buffer, 0, removeCount)
-                            _stream.Write(buffer, 0, removeCount)
-                            count -= removeCount
+                            If count < blockSize Then blockSize = CInt(count)
+                            inputStream.Read(buffer, 0, blockSize)
+                            _stream.Write(buffer, 0, blockSize)
+                            count -= blockSize
                         Loop
                     End If
                     ' 在重新命名的数据项中写入新的结构
@@ -536,10 +536,10 @@ Class StorageStream
                     _stream.WriteByte(1)
                     _stream.Flush()
                     _items(name) = newItem
-                    _removedItems(streamPos) = removedItem
+                    _removedItems(index) = removedItem
                     Return
                 End If
-                streamPos += 1
+                index += 1
             End While
             newItem = New StorageItem(_endPosition)
             newItem.NameLength = nameLen
@@ -548,16 +548,16 @@ Class StorageStream
             _stream.Seek(newItem.StartPosition, System.IO.SeekOrigin.Begin)
             ' The record starts out flagged as deleted until its data is complete.
             _stream.Write(newItem.GetStruct(True), 0, 11)
-            If nameLen > 0 Then _stream.Write(removedName, 0, nameLen)
+            If nameLen > 0 Then _stream.Write(nameBytes, 0, nameLen)
             If count > 0 Then
-                removeCount = _bufferSize
-                buffer = New Byte(0 To removeCount - 1) {}
+                blockSize = _bufferSize
+                buffer = New Byte(0 To blockSize - 1) {}
                 _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                 Do While count > 0
-                    If count < removeCount Then removeCount = CInt(count)
-                    inputStream.Read(buffer, 0, removeCount)
-                    _stream.Write(buffer, 0, removeCount)
-                    count -= removeCount
+                    If count < blockSize Then blockSize = CInt(count)
+                    inputStream.Read(buffer, 0, blockSize)
+                    _stream.Write(buffer, 0, blockSize)
+                    count -= blockSize
                 Loop
             End If
             _stream.Seek(newItem.StartPosition, System.IO.SeekOrigin.Begin)
@@ -570,9 +570,9 @@ Class StorageStream
             _removedItems.Add(removedItem)
             _endPosition = newItem.EndPosition
         Else
-            While streamPos < removeCount
+            While index < removeCount
                 ' 可以在下面使用一个数据项
-                newItem = _removedItems(streamPos)
+                newItem = _removedItems(index)
                 If newItem.CanReuse(nameLen, count) Then
                     ' 该数据项可以重用
                     newItem.NameLength = nameLen
@@ -580,18 +580,18 @@ Class StorageStream
                     ' 更新数据项的名称
                     If nameLen > 0 Then
                         _stream.Seek(newItem.NamePosition, System.IO.SeekOrigin.Begin)
-                        _stream.Write(removedName, 0, nameLen)
+                        _stream.Write(nameBytes, 0, nameLen)
                     End If
                     ' 更新数据项的数据
                     If count > 0 Then
-                        removeCount = _bufferSize
-                        buffer = New Byte(0 To removeCount - 1) {}
+                        blockSize = _bufferSize
+                        buffer = New Byte(0 To blockSize - 1) {}
                         _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                         Do While count > 0
-                            If count < removeCount Then removeCount = CInt(count)
-                            inputStream.Read(buffer, 0, removeCount)
-                            _stream.Write(buffer, 0, removeCount)
-                            count -= removeCount
+                            If count < blockSize Then blockSize = CInt(count)
+                            inputStream.Read(buffer, 0, blockSize)
+                            _stream.Write(buffer, 0, blockSize)
+                            count -= blockSize
                         Loop
                     End If
                     ' 写入新的结构数据项重命名
@@ -599,10 +599,10 @@ Class StorageStream
                     _stream.Write(newItem.GetStruct(False), 0, 11)
                     _stream.Flush()
                     _items.Add(name, newItem)
-                    _removedItems.RemoveAt(streamPos)
+                    _removedItems.RemoveAt(index)
                     Return
                 End If
-                streamPos += 1
+                index += 1
             End While
             newItem = New StorageItem(_endPosition)
             newItem.NameLength = nameLen
@@ -610,16 +610,16 @@ Class StorageStream
             ' 写入数据项
             _stream.Seek(newItem.StartPosition, System.IO.SeekOrigin.Begin)
             _stream.Write(newItem.GetStruct(True), 0, 11)
-            If nameLen > 0 Then _stream.Write(removedName, 0, nameLen)
+            If nameLen > 0 Then _stream.Write(nameBytes, 0, nameLen)
             If count > 0 Then
-                removeCount = _bufferSize
-                buffer = New Byte(0 To removeCount - 1) {}
+                blockSize = _bufferSize
+                buffer = New Byte(0 To blockSize - 1) {}
                 _stream.Seek(newItem.DataPosition, System.IO.SeekOrigin.Begin)
                 Do While count > 0
-                    If count < removeCount Then removeCount = CInt(count)
-                    inputStream.Read(buffer, 0, removeCount)
-                    _stream.Write(buffer, 0, removeCount)
-                    count -= removeCount
+                    If count < blockSize Then blockSize = CInt(count)
+                    inputStream.Read(buffer, 0, blockSize)
+                    _stream.Write(buffer, 0, blockSize)
+                    count -= blockSize
                 Loop
             End If
             _stream.Seek(newItem.StartPosition, System.IO.SeekOrigin.Begin)
