@@ -71,7 +71,7 @@ Friend Module GlobalModule
 
         Dim teamName As String
         For Each item As ListViewItem In frmMainWindow.lvAccounts.Items
-            teamName = item.SubItems(CInt(ColumnIndices.Team)).Text
+            teamName = item.SubItems(ColumnIndices.Team).Text
             If String.IsNullOrEmpty(teamName) Then
                 Continue For
             ElseIf cbo.Items.Contains(teamName) Then

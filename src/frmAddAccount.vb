@@ -92,7 +92,7 @@ Friend Class frmAddAccount
             ' Packs the screen point into one lParam with Y in the high word and X in the low
             ' word, e.g. (300, 200) gives 200 * 65536 + 300 = 13107500.
             Dim sParam As Integer = ((Cur.Y << 16) Or Cur.X)    'Concatenate the cursor coordinates into 1 parameter
-            SendMessage(tbNickname.Handle, &H7B, tbNickname.Handle.ToInt32(), sParam)   'Sends the USER WM_CONTEXTMENU message to the textbox
+            SendMessage(tbNickname.Handle, WM_CONTEXTMENU, tbNickname.Handle.ToInt32(), sParam)   'Sends the USER WM_CONTEXTMENU message to the textbox
         End If
     End Sub
 

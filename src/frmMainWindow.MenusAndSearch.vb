@@ -706,7 +706,7 @@ Partial Class frmMainWindow
 
             ' SubItems(2) is the birthday column, the same column that DateSorter sorts in
             ' lvAccounts_ColumnClick.
-            Date1 = StringToDate(CStr(Item.SubItems(2).Text))
+            Date1 = StringToDate(Item.SubItems(2).Text)
 
             If IsBirthday(Date1) AndAlso (Not IsToday(Date1)) Then
                 Item.BackColor = Clr03
@@ -789,10 +789,7 @@ Partial Class frmMainWindow
     End Function
 
     Private Sub ClearItemsBackgroundColor()
-        Dim color1 As Color
         Dim i As Integer
-
-        color1 = Color.White
 
         For i = 0 To lvAccounts.Items.Count - 1
             lvAccounts.Items(i).BackColor = Color.White

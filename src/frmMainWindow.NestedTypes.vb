@@ -69,8 +69,8 @@ Partial Friend Class frmMainWindow
         End Sub
 
         Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare
-            Dim xVal As Date = StringToDate(CType(x, ListViewItem).SubItems(CInt(ColumnIndices.Birthday)).Text)
-            Dim yVal As Date = StringToDate(CType(y, ListViewItem).SubItems(CInt(ColumnIndices.Birthday)).Text)
+            Dim xVal As Date = StringToDate(CType(x, ListViewItem).SubItems(ColumnIndices.Birthday).Text)
+            Dim yVal As Date = StringToDate(CType(y, ListViewItem).SubItems(ColumnIndices.Birthday).Text)
             ' Month, then a two-digit day: month 3 day 5 gives 305, and month 12 day 25 gives
             ' 1225. An empty birthday becomes 101.
             Dim xCode As Decimal = CDec(xVal.Month.ToString & xVal.Day.ToString.PadLeft(2, "0"c))
