@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Jobs 1 and 3 to 5: the account list as it is started, added to, edited and deleted.
+''' The account list as it is started, added to, edited and deleted.
 ''' </summary>
 Public Class AccountTests
     Inherits WindowTest

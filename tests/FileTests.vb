@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 
 ''' <summary>
-''' Jobs 10 and 11: importing accounts from a delimited text file and exporting the selected ones.
+''' Importing accounts from a delimited text file and exporting the selected ones.
 ''' </summary>
 Public Class FileTests
     Inherits WindowTest

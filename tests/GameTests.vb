@@ -2,7 +2,7 @@ Imports System.IO
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Jobs 18 and 20 against the stand-in game client of stubs/: key translations and logging in.
+''' Key translations and logging in, against the stand-in game client of stubs/.
 ''' </summary>
 Public Class GameTests
     Inherits WindowTest

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Jobs 6 to 9, 12 and 13: reordering, selecting, sorting, searching, copying and birthdays.
+''' Reordering, selecting, sorting, searching, copying and birthdays.
 ''' </summary>
 Public Class ListTests
     Inherits WindowTest

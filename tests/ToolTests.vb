@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 
 ''' <summary>
-''' Job 17: IniFile read through the stand-in profile functions, and the 其他工具 menu built from
+''' IniFile read through the stand-in profile functions, and the 其他工具 menu built from
 ''' Tools.ini beside the program.
 ''' </summary>
 Public Class ToolTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2, 14 to 16 and 19: the view, the tray, read-only mode, what is kept between runs, About.
+''' The view, the tray, read-only mode, what is kept between runs, About.
 ''' </summary>
 Public Class ViewTests
     Inherits WindowTest
