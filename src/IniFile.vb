@@ -2,7 +2,7 @@ Option Strict On
 Imports System.ComponentModel
 
 ''' <summary>
-''' IniFile：读写以 IniFile 格式存储的文件
+''' IniFile：读写以 INI 格式存储的文件
 ''' </summary>
 Friend Class IniFile
 
@@ -61,7 +61,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 根据指定的文件名创建 IniFile 对象
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     Public Sub New(ByVal fileName As String)
         Me.New(fileName, 32767) ' (64kb(65535) - 1) / sizeof(Char)
     End Sub
@@ -69,7 +69,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 根据指定的文件名和指定的缓冲增加值创建 IniFile 对象
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="bufferIncrement">读写时用于缓冲区的每一次增加的大小，单位是字符。</param>
     ''' <exception cref="System.ArgumentOutOfRangeException">缓冲区增加值应在 256 ~ 32,767 之间</exception>
     Public Sub New(ByVal fileName As String, ByVal bufferIncrement As Integer)
@@ -100,7 +100,7 @@ Friend Class IniFile
     End Property
 
     ''' <summary>
-    ''' 获取该 IniFile 对象表示的 IniFile 文件的完整文件名。
+    ''' 获取该 IniFile 对象表示的 INI 文件的完整文件名。
     ''' </summary>
     Public ReadOnly Property FileName() As String
         Get
@@ -109,7 +109,7 @@ Friend Class IniFile
     End Property
 
     ''' <summary>
-    ''' 在读写“IniFile”时用于增加缓冲区的大小，单位是字符。
+    ''' 在读写 INI 文件时用于增加缓冲区的大小，单位是字符。
     ''' </summary>
     ''' <exception cref="System.ArgumentOutOfRangeException">缓冲区增加值应在 256 ~ 32,767 之间</exception>
     Public Property BufferIncrement() As Integer
@@ -923,7 +923,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 返回表示当前 IniFile 的字符串。
     ''' </summary>
-    ''' <returns>IniFile 格式的字符串。</returns>
+    ''' <returns>INI 格式的字符串。</returns>
     Public Overrides Function ToString() As String
         Dim iniString As String = [String].Empty
 
@@ -951,9 +951,9 @@ Friend Class IniFile
 #Region " Only Create Object "
 
     ''' <summary>
-    ''' 获取 IniFile 文件对象
+    ''' 获取 INI 文件的 IniFile 对象
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <returns>IniFile 实例。</returns>
     ''' <remarks>仅生成 Ini 单个调用方便。
     ''' <example>
@@ -968,10 +968,10 @@ Friend Class IniFile
         Return [Get](fileName, 32767) ' (64kb(65535) - 1) / sizeof(Char)
     End Function
     ''' <summary>
-    ''' 获取 IniFile 文件对象
+    ''' 获取 INI 文件的 IniFile 对象
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
-    ''' <param name="bufferIncrement">在读写“IniFile”时用于增加缓冲区的大小，单位是字符。</param>
+    ''' <param name="fileName">INI 文件名。</param>
+    ''' <param name="bufferIncrement">在读写 INI 文件时用于增加缓冲区的大小，单位是字符。</param>
     ''' <returns>IniFile 实例。</returns>
     ''' <exception cref="System.ArgumentOutOfRangeException">缓冲区增加值应在 256 ~ 32,767 之间</exception>
     Public Shared Function [Get](ByVal fileName As String, ByVal bufferIncrement As Integer) As IniFile
@@ -986,7 +986,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 创建文件，如果文件已存在，则不会清空文件
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <returns>IniFile 实例。</returns>
     Public Shared Function Create(ByVal fileName As String) As IniFile
         Return Create(fileName, 32767, False) ' (64kb(65535) - 1) / sizeof(Char)
@@ -994,8 +994,8 @@ Friend Class IniFile
     ''' <summary>
     ''' 创建文件，如果文件已存在，则不会清空文件
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
-    ''' <param name="bufferIncrement">在读写“IniFile”时用于增加缓冲区的大小，单位是字符。</param>
+    ''' <param name="fileName">INI 文件名。</param>
+    ''' <param name="bufferIncrement">在读写 INI 文件时用于增加缓冲区的大小，单位是字符。</param>
     ''' <returns>IniFile 实例。</returns>
     ''' <exception cref="System.ArgumentOutOfRangeException">缓冲区增加值应在 256 ~ 32,767 之间</exception>
     Public Shared Function Create(ByVal fileName As String, ByVal bufferIncrement As Integer) As IniFile
@@ -1004,7 +1004,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 创建文件
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="truncate">指定是否清空已经存在的文件。</param>
     ''' <returns>IniFile 实例。</returns>
     Public Shared Function Create(ByVal fileName As String, ByVal truncate As Boolean) As IniFile
@@ -1013,8 +1013,8 @@ Friend Class IniFile
     ''' <summary>
     ''' 创建文件
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
-    ''' <param name="bufferIncrement">在读写“IniFile”时用于增加缓冲区的大小，单位是字符。</param>
+    ''' <param name="fileName">INI 文件名。</param>
+    ''' <param name="bufferIncrement">在读写 INI 文件时用于增加缓冲区的大小，单位是字符。</param>
     ''' <param name="truncate">指定是否清空已经存在的文件。</param>
     ''' <returns>IniFile 实例。</returns>
     ''' <exception cref="System.ArgumentOutOfRangeException">缓冲区增加值应在 256 ~ 32,767 之间</exception>
@@ -1033,7 +1033,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 将一个字符串值或数组值写入 IniFile 中的某个“Section”下的“Key”，如果同名的“Key”存在，则覆盖之。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <param name="stringValue">“Key”的字符串值。</param>
@@ -1050,7 +1050,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 从 IniFile 中读取某个“Section”下的“Key”的值，转换为一个字符串。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <returns>“Key”的字符串值，如果指定的“Key”不存在，则返回默认字符串值 String.Empty。</returns>
@@ -1063,7 +1063,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 从 IniFile 中读取某个“Section”下的“Key”的值，转换为一个字符串。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <param name="defaultString">指定“Key”不存在时，返回的默认字符串值。</param>
@@ -1080,7 +1080,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 将一个数组值写入 IniFile 中的某个“Section”下的“Key”，如果同名的“Key”存在，则覆盖之。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <param name="data">“Key”的数组值。</param>
@@ -1097,7 +1097,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 从 IniFile 中读取某个“Section”下的“Key”的值，转换为一个数组。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <returns>“Key”的数组值，如果指定的“Key”不存在，则返回空数组。</returns>
@@ -1110,7 +1110,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 从 IniFile 中读取某个“Section”下的“Key”的值，转换为一个匹配数据长度的数组。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <param name="matchLength">指定的数组值长度，用于匹配数据！</param>
@@ -1133,7 +1133,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 从 IniFile 中读取某个“Section”下的“Key”的值，转换为一个 32 位有符号整数。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <returns>“Key”的 32 位有符号整数值，如果指定的“Key”不存在，则返回默认的 32 位有符号整数 0。</returns>
@@ -1145,7 +1145,7 @@ Friend Class IniFile
     ''' <summary>
     ''' 从 IniFile 中读取某个“Section”下的“Key”的值，转换为一个 32 位有符号整数。
     ''' </summary>
-    ''' <param name="fileName">“IniFile”文件名。</param>
+    ''' <param name="fileName">INI 文件名。</param>
     ''' <param name="sectionName">“Section”名称，不区分大小写。</param>
     ''' <param name="keyName">“Key”名称，不区分大小写。</param>
     ''' <param name="defaultValue">指定“Key”不存在时，返回的默认的 32 位有符号整数。</param>
