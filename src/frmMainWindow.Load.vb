@@ -29,7 +29,7 @@ Partial Friend Class frmMainWindow
         ShowTodayInfo()
 
         '显示当前状态
-        Dim selCount As Boolean
+        Dim somethingSelected As Boolean
         Dim sel As Integer
         Dim total As Integer
         With lvAccounts
@@ -40,8 +40,8 @@ Partial Friend Class frmMainWindow
             total = .Items.Count
 
             ' With nothing selected the status shows the total instead, e.g. "5 个账号".
-            selCount = sel > 0
-            If selCount Then
+            somethingSelected = sel > 0
+            If somethingSelected Then
                 If sel = 1 Then
                     With .SelectedItems(0)
                         ' Takes the first two sub-items, so every list item needs at least two

@@ -71,9 +71,9 @@ Friend Class frmManageKTs
     End Sub
 
     Private Sub lbKeyTranslates_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbKeyTranslates.SelectedIndexChanged
-        Dim hasEnabled As Boolean = (lbKeyTranslates.SelectedIndex <> -1)
-        btnRemove.Enabled = hasEnabled
-        btnApply.Enabled = hasEnabled
+        Dim somethingSelected As Boolean = (lbKeyTranslates.SelectedIndex <> -1)
+        btnRemove.Enabled = somethingSelected
+        btnApply.Enabled = somethingSelected
     End Sub
 
 End Class
